@@ -19,6 +19,10 @@ Partial Public Class Form1
         Dim intCtr As Integer
         Dim blDelete As Boolean = False
         Try
+            ' Mono keeps a selection through Items.Clear and then throws on the next SelectedIndex,
+            ' so both selections are cleared first.
+            dmRemove.SelectedIndex = -1
+            dmAdd.SelectedIndex = -1
             dmRemove.Items.Clear()
             dmAdd.Items.Clear()
             For i = 0 To intScenes - 1

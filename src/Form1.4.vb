@@ -55,7 +55,7 @@ Partial Public Class Form1
         DisableButtons(True)
     End Sub
 
-    Private Sub menuOpen_Click(sender As Object, e As EventArgs) Handles menuOpen.Click
+    Private Sub menuOpen_Click(sender As Object, e As EventArgs) Handles menuOpen.Click, cmdLoad.Click
         With OpenFileDialog
             .Filter = "SceneMax files (*.zsm)|*.zsm"
             .InitialDirectory() = Environment.GetFolderPath(Environment.SpecialFolder.UserProfile) & "\Music\Playlists"
@@ -124,12 +124,12 @@ Partial Public Class Form1
         SaveSMFile(False)
     End Sub
 
-    Private Sub menuSaveAs_Click(sender As Object, e As EventArgs) Handles menuSaveAs.Click
+    Private Sub menuSaveAs_Click(sender As Object, e As EventArgs) Handles menuSaveAs.Click, cmdSave.Click
         If menuSave.Enabled = False Then menuSave.Enabled = True
         SaveSMFile(True)
     End Sub
 
-    Private Sub menuPlaylist_Click(sender As Object, e As EventArgs) Handles menuPlaylist.Click
+    Private Sub menuPlaylist_Click(sender As Object, e As EventArgs) Handles menuPlaylist.Click, cmdImport.Click
         ImportPlaylist()
     End Sub
 

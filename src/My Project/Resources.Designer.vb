@@ -1,0 +1,53 @@
+Namespace My.Resources
+
+    '''<summary>
+    '''  A strongly-typed resource class, for looking up localized strings, etc.
+    '''</summary>
+    <Global.Microsoft.VisualBasic.HideModuleNameAttribute()> _
+    Friend Module Resources
+
+        Private resourceMan As Global.System.Resources.ResourceManager
+
+        '''<summary>
+        '''  Returns the cached ResourceManager instance used by this class.
+        '''</summary>
+        Friend ReadOnly Property ResourceManager() As Global.System.Resources.ResourceManager
+            Get
+                If Object.ReferenceEquals(resourceMan, Nothing) Then
+                    resourceMan = New Global.System.Resources.ResourceManager("SceneMaxVLC.Resources", GetType(Resources).Assembly)
+                End If
+                Return resourceMan
+            End Get
+        End Property
+
+        Friend ReadOnly Property NewFile_16x() As System.Drawing.Bitmap
+            Get
+                Return CType(ResourceManager.GetObject("NewFile_16x"), System.Drawing.Bitmap)
+            End Get
+        End Property
+
+        Friend ReadOnly Property OpenFile_16x() As System.Drawing.Bitmap
+            Get
+                Return CType(ResourceManager.GetObject("OpenFile_16x"), System.Drawing.Bitmap)
+            End Get
+        End Property
+
+        Friend ReadOnly Property SaveStatusBar1_16x() As System.Drawing.Bitmap
+            Get
+                Return CType(ResourceManager.GetObject("SaveStatusBar1_16x"), System.Drawing.Bitmap)
+            End Get
+        End Property
+
+        Friend ReadOnly Property Exit_16x() As System.Drawing.Bitmap
+            Get
+                Return CType(ResourceManager.GetObject("Exit_16x"), System.Drawing.Bitmap)
+            End Get
+        End Property
+
+        Friend ReadOnly Property HelpApplication_16x() As System.Drawing.Bitmap
+            Get
+                Return CType(ResourceManager.GetObject("HelpApplication_16x"), System.Drawing.Bitmap)
+            End Get
+        End Property
+    End Module
+End Namespace
