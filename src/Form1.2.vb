@@ -243,11 +243,9 @@ Partial Public Class Form1
             Else
                 If i = intPositionX.Count - 2 Then DisableButtons(False)  'If on the final item in the playlist
                 If blNextitem(i) Then
-                    ' This advances the stored item of the finishing scene, and that advanced
-                    ' value chooses the file; it stays changed when the list loops.
-                    intPlitem(i) += 1
-                    If intPlitem(i) < strPLScenes.Count Then Player.SetMedia(New IO.FileInfo(strPLScenes(intPlitem(i))))
+                    ' The next scene's own item chooses the file, as in NextScene.
                     i += 1
+                    If intPlitem(i) < strPLScenes.Count Then Player.SetMedia(New IO.FileInfo(strPLScenes(intPlitem(i))))
                     Player.Play()
                     Player.Time = intPositionX(i)
                 Else

@@ -22,6 +22,14 @@ Public Class FormDriver
         IO.File.Create(IO.Path.Combine(TempDir, "SceneMaxVLC", "Recent.txt")).Dispose()
         Form = New SceneMaxVLC.Form1
         closer.Start()
+        ' As after start-up, Timer2's first tick has run and stopped it.
+        PumpUntil(Function() Not Item("Timer2").Enabled)
+    End Sub
+
+    ''' <summary>Shows the window with Load's handler, and so the licence check, left out.</summary>
+    Public Sub ShowWithoutLoad()
+        GetType(Form).GetEvent("Load").RemoveEventHandler(Form, [Delegate].CreateDelegate(GetType(EventHandler), Form, "Form1_Load"))
+        Form.Show()
     End Sub
 
     ''' <summary>A field or property of Form1, such as intPositionX or cmdPlay.</summary>

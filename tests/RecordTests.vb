@@ -1,0 +1,42 @@
+Public Class RecordTests
+    <Fact>
+    Public Sub RecordsScenesAcrossTwoFiles()
+        Using d As New FormDriver
+            d.ImportVideos("clip one.mp4", "clip2.mp4")
+            Dim player As Vlc.DotNet.Forms.VlcControl = d("Player")
+            d.Click("cmdPlayrec")
+            Assert.True(d("cmdInclude").Enabled And d("cmdNext").Enabled And d("cmdStop").Enabled)
+            For Each mark In {200, 500, 900, 1300}
+                Assert.True(d.PumpUntil(Function() player.Time >= mark))
+                d.Click("cmdInclude")
+            Next
+            d.Click("cmdNext")
+            ' Timer2 opens the second file.
+            Assert.True(d.PumpUntil(Function() Not d("blMediaended") And player.IsPlaying))
+            For Each mark In {300, 700}
+                Assert.True(d.PumpUntil(Function() player.Time >= mark))
+                d.Click("cmdInclude")
+            Next
+            Dim scenes = d.Scenes()
+            Assert.Equal({"intPlitem: 0,0,1", "blNextitem: False,True,True"}, scenes.Skip(7))
+            Dim points = {d("intPositionX"), d("intPositionY")}.SelectMany(Function(list) CType(list, ArrayList).Cast(Of Object)).Select(Function(t) CInt(t) \ 100)
+            Assert.Equal({2, 9, 3, 5, 13, 7}, points)
+            Assert.Equal(FormatNumber(d("intPositionY")(1) / 1000, 1), d("TxtPoints")(1, 1).Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub RecordingEndsAfterTheLastFile()
+        Using d As New FormDriver
+            d.ImportVideos("clip one.mp4", "clip2.mp4")
+            Dim before = d.Scenes()
+            d.Click("cmdPlayrec")
+            d.Click("cmdNext")
+            Assert.True(d.PumpUntil(Function() Not d("blMediaended") And d("Player").IsPlaying))
+            d.Click("cmdNext")
+            Assert.True(d.PumpUntil(Function() Not d("Timer2").Enabled))
+            Assert.False(d("blRecording") Or d("Player").IsPlaying Or d("cmdPause").Enabled Or d("cmdStop").Enabled)
+            Assert.Equal(before, d.Scenes())
+        End Using
+    End Sub
+End Class
