@@ -79,9 +79,9 @@ Public Class FormDriver
     Public Sub ImportVideos(ParamArray names() As String)
         ' The length column as Windows 10 numbers it; Load sets it from the Windows version.
         Item("intDurationdetail") = 27
-        For Each name In names
-            Item("strPLScenes").Add(Media(name))
-            Item("intPLScenes").Add([Call]("GetDuration", Media(name)))
+        For Each video In names.Select(AddressOf Media)
+            Item("strPLScenes").Add(video)
+            Item("intPLScenes").Add([Call]("GetDuration", video))
         Next
         Dim strPath = IO.Path.Combine(TempDir, "SceneMaxVLC", "SceneMax.xspf")
         [Call]("SavePlaylist", strPath, "SceneMax Playlist", "My Scenes", False)

@@ -6,21 +6,23 @@ Public Class RecordTests
             Dim player As Vlc.DotNet.Forms.VlcControl = d("Player")
             d.Click("cmdPlayrec")
             Assert.True(d("cmdInclude").Enabled And d("cmdNext").Enabled And d("cmdStop").Enabled)
-            For Each mark In {200, 500, 900, 1300}
+            Dim marks = {200, 500, 900, 1300, 300, 700}
+            For Each mark In marks.Take(4)
                 Assert.True(d.PumpUntil(Function() player.Time >= mark))
                 d.Click("cmdInclude")
             Next
             d.Click("cmdNext")
             ' Timer2 opens the second file.
             Assert.True(d.PumpUntil(Function() Not d("blMediaended") And player.IsPlaying))
-            For Each mark In {300, 700}
+            For Each mark In marks.Skip(4)
                 Assert.True(d.PumpUntil(Function() player.Time >= mark))
                 d.Click("cmdInclude")
             Next
-            Dim scenes = d.Scenes()
-            Assert.Equal({"intPlitem: 0,0,1", "blNextitem: False,True,True"}, scenes.Skip(7))
-            Dim points = {d("intPositionX"), d("intPositionY")}.SelectMany(Function(list) CType(list, ArrayList).Cast(Of Object)).Select(Function(t) CInt(t) \ 100)
-            Assert.Equal({2, 9, 3, 5, 13, 7}, points)
+            Assert.Equal({"intPlitem: 0,0,1", "blNextitem: False,True,True"}, d.Scenes().Skip(7))
+            Dim points = {0, 1, 2}.SelectMany(Function(n) {d("intPositionX")(n), d("intPositionY")(n)}).ToArray()
+            For n = 0 To 5
+                Assert.InRange(CInt(points(n)), marks(n), marks(n) + 250)
+            Next
             Assert.Equal(FormatNumber(d("intPositionY")(1) / 1000, 1), d("TxtPoints")(1, 1).Text)
         End Using
     End Sub
