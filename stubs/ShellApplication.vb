@@ -31,7 +31,7 @@ Public Class ShellFolder
             Case 0
                 Return item.Name
             Case LengthColumn
-                Dim length = TagLib.File.Create(item.FilePath).Properties.Duration
+                Dim length = TagLib.File.Create(item.FilePath, If(item.FilePath.EndsWith(".mov", StringComparison.OrdinalIgnoreCase), "taglib/mp4", Nothing), TagLib.ReadStyle.Average).Properties.Duration
                 Return New TimeSpan(length.Hours, length.Minutes, length.Seconds).ToString("hh\:mm\:ss")
             Case Else
                 Return ""

@@ -66,7 +66,7 @@ Namespace Global.Vlc.DotNet.Forms
             End If
             [Stop]()
             Try
-                mediaLength = CLng(TagLib.File.Create(file.FullName).Properties.Duration.TotalMilliseconds)
+                mediaLength = CLng(TagLib.File.Create(file.FullName, If(file.Extension.Equals(".mov", StringComparison.OrdinalIgnoreCase), "taglib/mp4", Nothing), TagLib.ReadStyle.Average).Properties.Duration.TotalMilliseconds)
             Catch ex As Exception
                 mediaLength = 0
             End Try

@@ -3,13 +3,14 @@ Public Class ImportTests
     Public Sub LoadVideosListsEachFileWithOneScene()
         Using d As New FormDriver
             d.ImportVideos("clip one.mp4")
-            d.ImportVideos("clip2.mp4")
+            ' A QuickTime .mov is read as the MP4 that it is.
+            d.ImportVideos("clip2.mp4", "clip3.mov")
             Dim labels = d("lblClipinfo")
-            Assert.Equal({"clip one", "2.0", "clip2", "1.0"}, {labels(0, 0).Text, labels(1, 0).Text, labels(0, 1).Text, labels(1, 1).Text})
+            Assert.Equal({"clip one", "2.0", "clip2", "1.0", "clip3", "2.0"}, {labels(0, 0).Text, labels(1, 0).Text, labels(0, 1).Text, labels(1, 1).Text, labels(0, 2).Text, labels(1, 2).Text})
             Dim boxes = d("TxtPoints")
-            Assert.Equal({"0.0", "2.0", "0.0", "1.0"}, {boxes(0, 0).Text, boxes(1, 0).Text, boxes(0, 1).Text, boxes(1, 1).Text})
-            Assert.Equal("intPlitem: 0,1", d.Scenes()(7))
-            Assert.Equal("blNextitem: True,True", d.Scenes()(8))
+            Assert.Equal({"0.0", "2.0", "0.0", "1.0", "0.0", "2.0"}, {boxes(0, 0).Text, boxes(1, 0).Text, boxes(0, 1).Text, boxes(1, 1).Text, boxes(0, 2).Text, boxes(1, 2).Text})
+            Assert.Equal("intPlitem: 0,1,2", d.Scenes()(7))
+            Assert.Equal("blNextitem: True,True,True", d.Scenes()(8))
             Assert.True(d("cmdPlay").Enabled And d("cmdPlayrec").Enabled And d("cmdUpdate").Enabled)
             Assert.Empty(d.Messages)
         End Using
