@@ -266,7 +266,7 @@ Partial Public Class Form1
 
         'The following lines are tested to check if media has ended and playback previously scene moved on
         If blDisablebuttons Then  'Run this disable button code if media ends
-            DisableButtons(True) : blDisablebuttons = False : Timer.Enabled = False : If blFullscreen Then SetFullscreen(False)
+            DisableButtons(True) : blDisablebuttons = False : Timer.Enabled = False : If ckbLoop.Checked = True Then PlayScenes() Else If blFullscreen Then SetFullscreen(False)
         ElseIf blMediaended Then
             NextScene()  'Reset the scene clip if it ends unintentionally
         End If

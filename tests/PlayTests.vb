@@ -28,6 +28,41 @@ Public Class PlayTests
     End Sub
 
     <Fact>
+    Public Sub LoopStartsAgainWhenTheLastScenePlaysToItsFilesEnd()
+        Using d = ThreeScenes()
+            d("ckbLoop").Checked = True
+            d.Click("cmdPlay")
+            Assert.True(d.PumpUntil(Function() d("i") = 2))
+            Assert.True(d.PumpUntil(Function() d("i") = 0))
+            Assert.InRange(CLng(d("Player").Time), 0, 600)
+            Assert.True(d("Timer").Enabled And d("cmdNextscene").Enabled And d("cmdStop").Enabled)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub FullscreenShowsTheBandUntilHiddenOrLeft()
+        Using d As New FormDriver
+            d.ShowWithoutLoad()
+            d.ImportVideos("clip one.mp4")
+            d("radRes1").Checked = True
+            d("ckbFullscreen").Checked = True
+            d.Click("cmdPlay")
+            Dim screenBounds = Screen.PrimaryScreen.Bounds
+            Assert.InRange(CInt(d("Player").Width), screenBounds.Width - 48, screenBounds.Width)
+            Assert.False(d.Form.MainMenuStrip.Visible Or d("TabControl1").Visible Or d("cmdPlay").Visible)
+            Dim band = {"cmdNextscene", "cmdPause", "cmdFullscreen", "cmdHide"}.Select(Function(name) d(name)).ToArray()
+            Assert.All(band, Sub(button) Assert.True(button.Visible And button.Top = screenBounds.Height - 20))
+            d.Click("cmdHide")
+            Assert.All(band, Sub(button) Assert.False(button.Visible))
+            ' Exit Fullscreen's click, which the hidden band no longer offers a user.
+            d.Click("cmdFullscreen")
+            Assert.Equal(New Size(427, 240), d("Player").Size)
+            Assert.True(d.Form.MainMenuStrip.Visible And d("TabControl1").Visible And d("cmdPlay").Visible)
+            Assert.False(d("ckbFullscreen").Checked Or d("cmdFullscreen").Visible)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub SlowScenePlaysAtItsSpeedBetweenItsSlowPoints()
         Using d As New FormDriver
             d.ImportVideos("clip one.mp4")
