@@ -87,7 +87,7 @@ Partial Public Class Form1
             blDisablebuttons = True
         End If
 
-        If intCurrentscene < intScenes And blRecording Then
+        If blRecording AndAlso intPlitem(intCurrentscene - 1) < intPlitem(intScenes - 1) Then
             AdvanceRecorder()
             blMediaended = True
         Else

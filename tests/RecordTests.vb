@@ -29,16 +29,23 @@ Public Class RecordTests
 
     <Fact>
     Public Sub RecordingEndsAfterTheLastFile()
-        Using d As New FormDriver
-            d.ImportVideos("clip one.mp4", "clip2.mp4")
-            Dim before = d.Scenes()
-            d.Click("cmdPlayrec")
-            d.Click("cmdNext")
-            Assert.True(d.PumpUntil(Function() Not d("blMediaended") And d("Player").IsPlaying))
-            d.Click("cmdNext")
-            Assert.True(d.PumpUntil(Function() Not d("Timer2").Enabled))
-            Assert.False(d("blRecording") Or d("Player").IsPlaying Or d("cmdPause").Enabled Or d("cmdStop").Enabled)
-            Assert.Equal(before, d.Scenes())
-        End Using
+        ' The last file holds its own scene, then two scenes.
+        For Each scenesOnLastFile In {1, 2}
+            Using d As New FormDriver
+                d.ImportVideos("clip one.mp4", "clip2.mp4")
+                If scenesOnLastFile = 2 Then
+                    d("intPositionY")(1) = 400
+                    d.Call("AddScene", New Long() {600, 900, 0, 0, 100}, 2)
+                End If
+                Dim before = d.Scenes()
+                d.Click("cmdPlayrec")
+                d.Click("cmdNext")
+                Assert.True(d.PumpUntil(Function() Not d("blMediaended") And d("Player").IsPlaying))
+                d.Click("cmdNext")
+                Assert.True(d.PumpUntil(Function() Not d("Timer2").Enabled))
+                Assert.False(d("blRecording") Or d("Player").IsPlaying Or d("cmdPause").Enabled Or d("cmdStop").Enabled)
+                Assert.Equal(before, d.Scenes())
+            End Using
+        Next
     End Sub
 End Class
