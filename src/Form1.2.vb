@@ -195,11 +195,10 @@ Partial Public Class Form1
         Player.Stop()
         ' i must be 0 before the first tick, since Timer_Tick indexes every scene list with it.
         i = 0
-        ' This always opens file 0, not the file given by intPlitem(0).
-        Player.SetMedia(New IO.FileInfo(strPLScenes(0)))
+        Player.SetMedia(New IO.FileInfo(strPLScenes(intPlitem(0))))
         blPlaytoend = isPlaytoend(0)  'If the clip is set to play until the end (dur = 0 or event non-existant)
         If blFullscreen Then SetFullscreen(True)
-        Player.Play()  'Play current clip opens media of the 1st scene and it may be of a clip that is not scene 1
+        Player.Play()  'Play current clip opens media of the 1st scene
         ' Positions are in milliseconds, like Player.Time.
         Player.Time = intPositionX(0)
         blBox = False  'Reset the timer disable so it works
@@ -275,10 +274,11 @@ Partial Public Class Form1
     Private Sub LoadPlaylist(ByVal strFilepath As String, ByVal blReset As Boolean)
         ' Load playlist and add media sources to the arraylist (all or just new ones)
         Dim intOldscenes = intFiles  'Detect if scenes have been added to a playlist
+        Dim XMLfs As FileStream = Nothing
         Try
             Dim XMLpl As New Xml.XmlDataDocument
             Dim XMLnodes As Xml.XmlNodeList
-            Dim XMLfs = New FileStream(strFilepath, FileMode.Open, FileAccess.Read)
+            XMLfs = New FileStream(strFilepath, FileMode.Open, FileAccess.Read)
 
             ' With no resolver, external DTDs and entities referenced by the file are not fetched.
             XMLpl.XmlResolver = Nothing
@@ -362,15 +362,15 @@ Partial Public Class Form1
                 intScenes = blNextitem.Count
             End If
 
-
+            ' Only a load that went through enables these.
+            cmdPlay.Enabled = True
+            cmdPlayrec.Enabled = True
+            cmdUpdate.Enabled = True
         Catch ex As Exception
             MsgBox("Error loading playlist file. The exception is: " & ex.Message, MsgBoxStyle.Critical)
+        Finally
+            If XMLfs IsNot Nothing Then XMLfs.Close()
         End Try
-
-        ' These run after a failed load as well.
-        cmdPlay.Enabled = True
-        cmdPlayrec.Enabled = True
-        cmdUpdate.Enabled = True
     End Sub
 
     Private Sub WriteLabels()

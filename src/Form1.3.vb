@@ -195,8 +195,8 @@ Partial Public Class Form1
                 txtF.Width = 250         'Caption Box
                 TxtPoints(5, i) = txtF
             Next i
-            If Lines + intVertspace > TabPage9.Size.Height Then
-                TabControl2.Size = New Size(300, Lines + intVertspace + 20)
+            If intVertstart + Lines * intVertspace > TabPage9.Size.Height Then
+                TabControl2.Size = New Size(300, intVertstart + Lines * intVertspace + 20)
                 ptA = cmdUpdate.Location
                 ' Keeps cmdUpdate 5 px below the resized TabControl2.
                 ptA.Y = TabControl2.Location.Y + (TabControl2.Size.Height) + 5
@@ -344,14 +344,14 @@ Partial Public Class Form1
         WriteBoxes()
     End Sub
 
-    Private Sub SavePlaylist(filepath As String, title As String, desc As String, isExternal As Boolean)
+    Private Function SavePlaylist(filepath As String, title As String, desc As String, isExternal As Boolean) As Boolean
 
         Dim strFinal As String
 
         strFinal = "<?xml version=""1.0"" encoding=""UTF-8""?>" & vbCrLf
         strFinal &= "<playlist xmlns=""http://xspf.org/ns/0/"" xmlns:vlc=""http://www.videolan.org/vlc/playlist/ns/0/"" version=""1"" >" & vbCrLf
-        strFinal &= "<title>" & title & "</title>" & vbCrLf
-        strFinal &= "<desc>" & desc & "</desc>" & vbCrLf
+        strFinal &= "<title>" & Security.SecurityElement.Escape(title) & "</title>" & vbCrLf
+        strFinal &= "<desc>" & Security.SecurityElement.Escape(desc) & "</desc>" & vbCrLf
         strFinal &= "<trackList>" & vbCrLf
         Dim strEndList As String = "</trackList>" & vbCrLf
         strEndList &= "<extension application=""http://www.videolan.org/vlc/playlist/0"">" & vbCrLf
@@ -360,7 +360,7 @@ Partial Public Class Form1
         Dim strExtension As String = ""
 
         For i = 0 To strPLScenes.Count - 1
-            strTracks = strTracks & "<track>" & vbCrLf & "<location>" & strPLScenes.Item(i) & "</location>" & vbCrLf
+            strTracks = strTracks & "<track>" & vbCrLf & "<location>" & Security.SecurityElement.Escape(strPLScenes.Item(i)) & "</location>" & vbCrLf
             ' XSPF reads duration as milliseconds.
             strTracks &= "<duration>" & intPLScenes.Item(i).ToString & "</duration>" & vbCrLf
             strTracks &= "<extension application=""http://www.videolan.org/vlc/playlist/0"">" & vbCrLf
@@ -381,6 +381,7 @@ Partial Public Class Form1
             ' Set only once the file is written. A failed write leaves it and the pending lists
             ' unchanged.
             blFromSM = True
+            SavePlaylist = True
             If isExternal Then
                 WriteSRTs(chkSubtitles.Checked, chkTitledes.Checked)
             Else
@@ -391,9 +392,10 @@ Partial Public Class Form1
             End If
         Catch e As Exception
             MsgBox("Error saving playlist file. The exception is: " & e.Message, MsgBoxStyle.Critical)
+            SavePlaylist = False
         End Try
 
-    End Sub
+    End Function
 
     Private Sub ChangeResolution(intBox As Object)
 
@@ -525,7 +527,7 @@ Partial Public Class Form1
                     strPLScenes.Add(OpenFileDialog.FileNames(i))
                     intPLScenes.Add(GetDuration(OpenFileDialog.FileNames(i)))
                 Next i
-                SavePlaylist(strPath, "SceneMax Playlist", "My Scenes", False)
+                If Not SavePlaylist(strPath, "SceneMax Playlist", "My Scenes", False) Then Exit Sub
                 ' The second argument is True only when no files are loaded yet.
                 If intFiles > 0 Then
                     LoadPlaylist(strPath, False)

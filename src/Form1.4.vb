@@ -43,9 +43,9 @@ Partial Public Class Form1
 
         If Timer.Enabled = True Then Timer.Enabled = False
 
-        ' Timer2 running means a recording is in progress, so its flags are cleared along with the
-        ' timer.
-        If Timer2.Enabled = True Then
+        ' Timer2 running, or a paused recording, means a recording is in progress, so its flags are
+        ' cleared along with the timer.
+        If Timer2.Enabled = True Or blRecording = True Then
             lblTime.Visible = False
             blRecording = False
             blRecordaddscene = False
@@ -68,8 +68,8 @@ Partial Public Class Form1
 
             If .ShowDialog() = Windows.Forms.DialogResult.OK Then
                 strScenesPath = OpenFileDialog.FileName
-                ' The comparison is case-sensitive, so ".ZSM" is rejected.
-                If Strings.Right(strScenesPath, 4) = ".zsm" Then
+                ' The comparison ignores case, so ".ZSM" is taken too.
+                If LCase(Strings.Right(strScenesPath, 4)) = ".zsm" Then
                     menuSave.Enabled = True
                     OpenSMFile(strScenesPath)
                 Else

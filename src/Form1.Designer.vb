@@ -880,7 +880,7 @@ Partial Class Form1
         '
         Me.menuExit.Image = My.Resources.Resources.Exit_16x
         Me.menuExit.Name = "menuExit"
-        Me.menuExit.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.X), System.Windows.Forms.Keys)
+        Me.menuExit.ShortcutKeys = CType((System.Windows.Forms.Keys.Alt Or System.Windows.Forms.Keys.F4), System.Windows.Forms.Keys)
         Me.menuExit.Size = New System.Drawing.Size(138, 22)
         Me.menuExit.Text = "E&xit"
         '
@@ -918,7 +918,7 @@ Partial Class Form1
         '
         'HelpProvider
         '
-        Me.HelpProvider.HelpNamespace = "M:\Programming\SceneMax-docs\Help\VLCHelp\SceneMaxVLC.chm"
+        Me.HelpProvider.HelpNamespace = System.IO.Path.Combine(System.Windows.Forms.Application.StartupPath, "SceneMaxVLC.chm")
         '
         'Player
         '

@@ -280,8 +280,8 @@ Partial Public Class Form1
             intPositionY.RemoveAt(intLine)
 
             ' This must be read before the entry is removed, so the flag passes back to the
-            ' previous scene.
-            If blNextitem(intLine) Then blNextitem(intLine - 1) = True
+            ' previous scene; the first scene has none.
+            If intLine > 0 AndAlso blNextitem(intLine) Then blNextitem(intLine - 1) = True
             blNextitem.RemoveAt(intLine)
 
             intSlowX.RemoveAt(intLine)

@@ -24,6 +24,12 @@ Public Class EditTests
             d.Click("cmdAdd")
             Assert.StartsWith("Error adding a new scene", Assert.Single(d.Messages))
             Assert.Equal(2, d("intScenes"))
+
+            ' A typed 1 takes out the first file's only scene, which has no scene before it.
+            d.Call("RemoveScene", 0)
+            Assert.Equal({"intPositionX: 0", "intPositionY: 1000", "intSlowX: 0", "intSlowY: 0", "intSlowspeed: 100",
+                          "blSlow: False", "strCaption: clip2", "intPlitem: 1", "blNextitem: True"}, d.Scenes())
+            Assert.Single(d.Messages)
         End Using
     End Sub
 

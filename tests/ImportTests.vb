@@ -14,6 +14,12 @@ Public Class ImportTests
             Assert.True(d("cmdPlay").Enabled And d("cmdPlayrec").Enabled And d("cmdUpdate").Enabled)
             Assert.Empty(d.Messages)
         End Using
+        ' More rows than the tab holds grow it, so the last row shows.
+        Using d As New FormDriver
+            d.ShowWithoutLoad()
+            d.ImportVideos(Enumerable.Repeat("clip2.mp4", 8).ToArray())
+            Assert.InRange(CInt(d("TxtPoints")(1, 7).Bottom), 0, CInt(d("TabPage9").ClientSize.Height))
+        End Using
     End Sub
 
     <Fact>

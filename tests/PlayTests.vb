@@ -28,6 +28,18 @@ Public Class PlayTests
     End Sub
 
     <Fact>
+    Public Sub PlayOpensTheFirstScenesOwnFile()
+        Using d As New FormDriver
+            d.ImportVideos("clip one.mp4", "clip2.mp4")
+            d.Call("RemoveScene", 0)
+            d.Click("cmdPlay")
+            Assert.True(d.PumpUntil(Function() Not d("Timer").Enabled))
+            ' The scene ran to the end of the 1 second second file, not of the 2 second first one.
+            Assert.InRange(CLng(d("Player").Time), 1000, 1500)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub LoopStartsAgainWhenTheLastScenePlaysToItsFilesEnd()
         Using d = ThreeScenes()
             d("ckbLoop").Checked = True

@@ -24,6 +24,10 @@ Public Class RecordTests
                 Assert.InRange(CInt(points(n)), marks(n), marks(n) + 250)
             Next
             Assert.Equal(FormatNumber(d("intPositionY")(1) / 1000, 1), d("TxtPoints")(1, 1).Text)
+            ' Stop during a pause ends the recording too.
+            d.Click("cmdPause")
+            d.Click("cmdStop")
+            Assert.False(d("blRecording"))
         End Using
     End Sub
 

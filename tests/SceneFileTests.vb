@@ -3,22 +3,27 @@ Public Class SceneFileTests
     Public Sub SavedScenesOpenAgainInANewRun()
         Dim zsm, saved() As String
         Using d As New FormDriver
-            d.ImportVideos("clip one.mp4", "clip2.mp4")
+            ' The playlist beside the scenes holds a file name, title and description with XML's own marks.
+            d.ImportVideos("clip one.mp4", "tom & jerry.mp4")
             d("intPositionY")(0) = 1000
             d.Call("AddScene", New Long() {1200, 1800, 1300, 1600, 50}, 1)
             d("strCaption")(0) = "Opening"
             d("txtTitle").Text = "My title"
-            d("txtDesc").Text = "About it"
+            d("txtDesc").Text = "<About> it"
             zsm = IO.Path.Combine(d.TempDir, "scenes.zsm")
             d("strScenesPath") = zsm
             d("menuSave").Enabled = True
             d.Click("menuSave")
             saved = d.Scenes().Concat({String.Join(",", d("strPLScenes").ToArray()), String.Join(",", d("intPLScenes").ToArray())}).ToArray()
+            ' Ctrl+X in the title box, routed as Windows routes command keys, is left to the box to cut.
+            Dim title As TextBox = d("txtTitle")
+            Dim key = Message.Create(title.Handle, &H100, New IntPtr(Keys.X), IntPtr.Zero)
+            Assert.False(GetType(Control).GetMethod("ProcessCmdKey", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(title, {key, Keys.Control Or Keys.X}))
         End Using
         Using d As New FormDriver
             d.Call("OpenSMFile", zsm)
             Assert.Equal(saved, d.Scenes().Concat({String.Join(",", d("strPLScenes").ToArray()), String.Join(",", d("intPLScenes").ToArray())}))
-            Assert.Equal({"My title", "About it"}, {d("txtTitle").Text, d("txtDesc").Text})
+            Assert.Equal({"My title", "<About> it"}, {d("txtTitle").Text, d("txtDesc").Text})
             Assert.Equal({"1.2", "1.8", "1.3", "1.6", "50"}, Enumerable.Range(0, 5).Select(Function(n) d("TxtPoints")(n, 1).Text))
             Assert.Equal(zsm, d("strScenesPath"))
             Assert.True(d("menuSave").Enabled)
