@@ -4,14 +4,6 @@ Imports System.Xml
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-#Region "Variable Declarations"
-
-#End Region
-
-#Region "Controls"
-
-#End Region
-
 #Region "Subroutines"
 
     Private Sub WriteBoxes()
@@ -98,7 +90,7 @@ Partial Public Class Form1
             Me.Controls.Add(lblA)
             TabPage8.Controls.Add(lblA)
             lblA.Location = New Point(intLabelAleft, intVertstart + (i * intVertspace))
-            lblA.Width = intLabelwidth         'labels OK
+            lblA.Width = intLabelwidth
             lblA.Height = 20
             lblA.Text = "Label " & i & "A"
             lblClipinfo(0, i) = lblA
@@ -107,7 +99,7 @@ Partial Public Class Form1
             TabPage8.Controls.Add(lblB)
             ' Column B starts 20 px right of the end of column A.
             lblB.Location = New Point(intLabelAleft + intLabelwidth + 20, intVertstart + (i * intVertspace))
-            lblB.Width = intLabelwidth         'labels OK
+            lblB.Width = intLabelwidth
             lblB.Height = 20
             lblB.Text = "Label " & i & "B"
             lblClipinfo(1, i) = lblB
@@ -143,28 +135,28 @@ Partial Public Class Form1
                 ptA.X = intBoxAleft
                 ptA.Y = intVertstart + (i * intVertspace)
                 txtA.Location = ptA
-                txtA.Width = intBoxwidth         'textboxes OK
+                txtA.Width = intBoxwidth
                 TxtPoints(0, i) = txtA
                 txtB.Name = stA & "B"
                 Me.Controls.Add(txtB)
                 TabPage9.Controls.Add(txtB)
                 ptA.X += intBoxwidth + intBoxgap
                 txtB.Location = ptA
-                txtB.Width = intBoxwidth         'textboxes OK
+                txtB.Width = intBoxwidth
                 TxtPoints(1, i) = txtB
                 lblA.Name = "lblFile" & i
                 Me.Controls.Add(lblA)
                 TabPage9.Controls.Add(lblA)
                 ptA.X += intBoxwidth + intBoxgap
                 lblA.Location = ptA
-                lblA.Width = 20         'labels OK
+                lblA.Width = 20
                 'slow boxes
                 txtC.Name = stA & "C"
                 Me.Controls.Add(txtC)
                 TabPage10.Controls.Add(txtC)
                 ptA.X = intBoxAleft
                 txtC.Location = ptA
-                txtC.Width = intBoxwidth         'textboxes OK
+                txtC.Width = intBoxwidth
                 ' The slow start and end boxes start disabled; WriteBoxes enables them for slow
                 ' scenes.
                 txtC.Enabled = False
@@ -174,7 +166,7 @@ Partial Public Class Form1
                 TabPage10.Controls.Add(txtD)
                 ptA.X += intBoxwidth + intBoxgap
                 txtD.Location = ptA
-                txtD.Width = intBoxwidth         'textboxes OK
+                txtD.Width = intBoxwidth
                 txtD.Enabled = False
                 TxtPoints(3, i) = txtD
                 txtE.Name = stA & "E"
@@ -182,7 +174,7 @@ Partial Public Class Form1
                 TabPage10.Controls.Add(txtE)
                 ptA.X += intBoxwidth + intBoxgap
                 txtE.Location = ptA
-                txtE.Width = intBoxwidth         'textboxes OK
+                txtE.Width = intBoxwidth
                 ' EnableBoxes runs each time the speed box loses focus.
                 AddHandler txtE.Leave, AddressOf EnableBoxes
                 TxtPoints(4, i) = txtE
@@ -286,7 +278,6 @@ Partial Public Class Form1
             chkMenu.Visible = True
             TabControl1.Visible = True
             cmdFullscreen.Visible = False
-            'Fullscreen OK
             ckbFullscreen.Checked = False
             blFullscreen = False
             ' With hidden controls, the play buttons are shown again and cmdHide stays visible.

@@ -316,7 +316,7 @@ Partial Public Class Form1
     End Sub
 #End Region
 
-#Region "Display OK"
+#Region "Display"
     ''' <summary>
     ''' Caps duration at the item length minus backtime, never below 0, and returns True when
     ''' capped. Example: 90000 with length 60000 and backtime 5000 becomes 55000.
