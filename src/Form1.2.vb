@@ -273,7 +273,7 @@ Partial Public Class Form1
 
     Private Sub LoadPlaylist(ByVal strFilepath As String, ByVal blReset As Boolean)
         ' Load playlist and add media sources to the arraylist (all or just new ones)
-        Dim intOldscenes = intFiles  'Detect if scenes have been added to a playlist
+        Dim intOldfiles = intFiles  'Detect if scenes have been added to a playlist
         Dim XMLfs As FileStream = Nothing
         Try
             Dim XMLpl As New Xml.XmlDataDocument
@@ -344,7 +344,7 @@ Partial Public Class Form1
 
                 intScenes = intFiles  'Set amount of scenes for Label updates in the next part of the code decision
             Else
-                For i = intOldscenes To intFiles - 1
+                For i = intOldfiles To intFiles - 1
                     intPositionX.Add(0)
                     ' Unlike the reset branch, a zero duration is kept here, with no 10 second
                     ' default.

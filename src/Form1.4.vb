@@ -141,7 +141,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub SaveRecentFile(strPath As String)
-        Dim myDocumentspath As String = Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData) & "\SceneMaxVLC\Recent.txt"
+        Dim recentListPath As String = Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData) & "\SceneMaxVLC\Recent.txt"
         Dim item As ToolStripItem
 
         ' The list is reloaded from disk first, so Recent.txt, not memory, decides what is kept.
@@ -161,11 +161,11 @@ Partial Public Class Form1
             End While
 
             For Each straddedfile In MRUlist
-                item = New ToolStripMenuItem(straddedfile, Nothing, set_handler())
+                item = New ToolStripMenuItem(straddedfile, Nothing, RecentFileHandler())
                 menuRecent.DropDownItems.Add(item)
             Next
 
-            Using sw As System.IO.StreamWriter = New System.IO.StreamWriter(myDocumentspath, False)
+            Using sw As System.IO.StreamWriter = New System.IO.StreamWriter(recentListPath, False)
                 'Write the full list out to the stream
                 For Each straddedfile In MRUlist
                     sw.WriteLine(straddedfile)
@@ -200,14 +200,14 @@ Partial Public Class Form1
     End Sub
 
     Private Sub LoadRecentList()
-        Dim myDocumentspath As String = Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData) & "\SceneMaxVLC\Recent.txt"
+        Dim recentListPath As String = Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData) & "\SceneMaxVLC\Recent.txt"
         Dim recfile As String
 
         ' Cleared first, so a read failure leaves an empty list. Blank lines in the file are kept
         ' as entries.
         MRUlist.Clear()
         Try
-            Using sr As System.IO.StreamReader = New System.IO.StreamReader(myDocumentspath)
+            Using sr As System.IO.StreamReader = New System.IO.StreamReader(recentListPath)
                 recfile = ""
                 While InlineAssignHelper(recfile, sr.ReadLine()) IsNot Nothing
                     MRUlist.Enqueue(recfile)
@@ -239,10 +239,10 @@ Partial Public Class Form1
 
 #Region "Startup"
     Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        Dim userProfilePath As String = Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData) & "\SceneMaxVLC"
+        Dim appDataPath As String = Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData) & "\SceneMaxVLC"
         Dim osinfo As System.OperatingSystem = System.Environment.OSVersion
         Dim rc As Int32
-        Dim intResolution = Screen.PrimaryScreen.Bounds.Width
+        Dim intScreenwidth = Screen.PrimaryScreen.Bounds.Width
 
         ' Any nonzero result ends the program at once through End.
         rc = MicrocosmAPI.CM_CheckProtection(0)
@@ -258,23 +258,23 @@ Partial Public Class Form1
         End If
 
         ' Each option needs at least that primary screen width; at 1400 only radRes4 is disabled.
-        If intResolution < 1600 Then radRes4.Enabled = False
-        If intResolution < 1280 Then radRes3.Enabled = False
-        If intResolution < 960 Then radRes2.Enabled = False
+        If intScreenwidth < 1600 Then radRes4.Enabled = False
+        If intScreenwidth < 1280 Then radRes3.Enabled = False
+        If intScreenwidth < 960 Then radRes2.Enabled = False
 
-        If IO.Directory.Exists(userProfilePath) Then
+        If IO.Directory.Exists(appDataPath) Then
             LoadRecentList()
 
             For Each straddedfile In MRUlist
                 Dim item As ToolStripItem
-                item = New ToolStripMenuItem(straddedfile, Nothing, set_handler())
+                item = New ToolStripMenuItem(straddedfile, Nothing, RecentFileHandler())
                 menuRecent.DropDownItems.Add(item)
             Next
         Else
             ' An empty Recent.txt is created on first run so later reads find a file. Dispose
             ' releases the handle Create opens.
-            IO.Directory.CreateDirectory(userProfilePath)
-            Dim myFile As String = userProfilePath & "\Recent.txt"
+            IO.Directory.CreateDirectory(appDataPath)
+            Dim myFile As String = appDataPath & "\Recent.txt"
             IO.File.Create(myFile).Dispose()
         End If
 
@@ -304,7 +304,7 @@ Partial Public Class Form1
 #End Region
 
 #Region "MRU functions and events"
-    Private Function set_handler() As System.EventHandler
+    Private Function RecentFileHandler() As System.EventHandler
         Return New System.EventHandler(AddressOf Me.RecentFile_click)
     End Function
 
@@ -377,18 +377,17 @@ Partial Public Class Form1
                 Dim oFolder As Object = shl.[Namespace](System.IO.Path.GetDirectoryName(MovieFullPath))
 
                 For Each oItem In oFolder.Items
-                    Dim intMins, intSecs, intHours As Integer
+                    Dim intHours, intMins, intSecs As Integer
 
                     If oItem.Name = System.IO.Path.GetFileName(MovieFullPath) Then
                         Try
                             Dim lineData As String = oFolder.GetDetailsOf(oItem, intDurationdetail)
 
-                            intMins = Convert.ToInt32(Strings.Left(lineData, 2))
-                            intSecs = Convert.ToInt32(Mid(lineData, 4, 2))
-                            intHours = Convert.ToInt32(Mid(lineData, 7, 2))
-                            ' The constructor takes hours, minutes, seconds, so the first field
-                            ' fills hours: "01:23:45" gives 5025000 ms.
-                            tsDuration = New TimeSpan(intMins, intSecs, intHours)
+                            intHours = Convert.ToInt32(Strings.Left(lineData, 2))
+                            intMins = Convert.ToInt32(Mid(lineData, 4, 2))
+                            intSecs = Convert.ToInt32(Mid(lineData, 7, 2))
+                            ' "01:23:45" gives 5025000 ms.
+                            tsDuration = New TimeSpan(intHours, intMins, intSecs)
                             GetDuration = Convert.ToInt64(tsDuration.TotalMilliseconds)
                             Exit Function
                         Catch ex As Exception
@@ -405,7 +404,7 @@ Partial Public Class Form1
         End If
     End Function
 
-    Private Sub checkdir2(ByVal sender As Object, ByVal e As VlcLibDirectoryNeededEventArgs) Handles Player.VlcLibDirectoryNeeded
+    Private Sub Player_VlcLibDirectoryNeeded(ByVal sender As Object, ByVal e As VlcLibDirectoryNeededEventArgs) Handles Player.VlcLibDirectoryNeeded
         Dim dir As String
 
         ' On 64-bit Windows it looks under Program Files (x86), where a 32-bit VLC installs.
