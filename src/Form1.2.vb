@@ -377,7 +377,7 @@ Partial Public Class Form1
         For i = 0 To intFiles - 1  'Write clip information
             lblClipinfo(0, i).Text = System.IO.Path.GetFileNameWithoutExtension(strPLScenes(i))  'Write the name of the file without the path and extension
             ' Milliseconds are shown as seconds with one decimal, e.g. 12345 becomes "12.3".
-            lblClipinfo(1, i).Text = FormatNumber((Convert.ToDouble(intPLScenes(i)) / 1000).ToString, 1)
+            lblClipinfo(1, i).Text = FormatNumber(Convert.ToDouble(intPLScenes(i)) / 1000, 1)
         Next
     End Sub
 

@@ -191,7 +191,7 @@ Partial Public Class Form1
                 TabControl2.Size = New Size(300, intVertstart + Lines * intVertspace + 20)
                 ptA = cmdUpdate.Location
                 ' Keeps cmdUpdate 5 px below the resized TabControl2.
-                ptA.Y = TabControl2.Location.Y + (TabControl2.Size.Height) + 5
+                ptA.Y = TabControl2.Location.Y + TabControl2.Size.Height + 5
                 cmdUpdate.Location = ptA
             End If
             ' Set only when creation finished without error. SetControls uses it to choose between
@@ -465,7 +465,6 @@ Partial Public Class Form1
         If Player.VlcMediaPlayer.IsPlaying() Then
             Player.Stop()
         End If
-        Dim strFilepath As String
         Dim intReturn, intDays As Integer
         intReturn = MicrocosmAPI.CM_GetExpiryDate(intDays)
         ' Any non-zero result shows the error, and End closes the application at once without
@@ -479,10 +478,9 @@ Partial Public Class Form1
             OpenFileDialog.Filter = "VLC Playlist files (*.xspf)|*.xspf"
             OpenFileDialog.InitialDirectory = Environment.GetFolderPath(Environment.SpecialFolder.UserProfile) & "\Music\Playlists"
             If OpenFileDialog.ShowDialog() = Windows.Forms.DialogResult.OK Then
-                strFilepath = OpenFileDialog.FileName
                 ' SavePlaylist sets this back to True after it writes a file.
                 blFromSM = False
-                LoadPlaylist(strFilepath, True)
+                LoadPlaylist(OpenFileDialog.FileName, True)
                 SetControls()
             End If
         Catch e As Exception

@@ -142,7 +142,6 @@ Partial Public Class Form1
 
     Private Sub SaveRecentFile(strPath As String)
         Dim recentListPath As String = Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData) & "\SceneMaxVLC\Recent.txt"
-        Dim item As ToolStripItem
 
         ' The list is reloaded from disk first, so Recent.txt, not memory, decides what is kept.
         menuRecent.DropDownItems.Clear()
@@ -161,8 +160,7 @@ Partial Public Class Form1
             End While
 
             For Each straddedfile In MRUlist
-                item = New ToolStripMenuItem(straddedfile, Nothing, RecentFileHandler())
-                menuRecent.DropDownItems.Add(item)
+                menuRecent.DropDownItems.Add(New ToolStripMenuItem(straddedfile, Nothing, RecentFileHandler()))
             Next
 
             Using sw As System.IO.StreamWriter = New System.IO.StreamWriter(recentListPath, False)
@@ -266,16 +264,13 @@ Partial Public Class Form1
             LoadRecentList()
 
             For Each straddedfile In MRUlist
-                Dim item As ToolStripItem
-                item = New ToolStripMenuItem(straddedfile, Nothing, RecentFileHandler())
-                menuRecent.DropDownItems.Add(item)
+                menuRecent.DropDownItems.Add(New ToolStripMenuItem(straddedfile, Nothing, RecentFileHandler()))
             Next
         Else
             ' An empty Recent.txt is created on first run so later reads find a file. Dispose
             ' releases the handle Create opens.
             IO.Directory.CreateDirectory(appDataPath)
-            Dim myFile As String = appDataPath & "\Recent.txt"
-            IO.File.Create(myFile).Dispose()
+            IO.File.Create(appDataPath & "\Recent.txt").Dispose()
         End If
 
         'Get system major and minor versions
@@ -310,9 +305,7 @@ Partial Public Class Form1
 
     Private Sub RecentFile_click(sender As Object, e As EventArgs)
         ' The menu text is the full path, so it is opened directly.
-        Dim menuName As String = sender.text
-
-        OpenSMFile(menuName)
+        OpenSMFile(sender.text)
     End Sub
 #End Region
 
@@ -356,8 +349,6 @@ Partial Public Class Form1
 #Region "Duration Functions"
     Function GetDuration(MovieFullPath As String) As Long
         If System.IO.File.Exists(MovieFullPath) Then
-            Dim tsDuration As TimeSpan
-
             ' For 21 or 36 the duration comes from playing at triple rate. The value is
             ' Player.Time at the moment the user dismisses the message box.
             If intDurationdetail = 21 Or intDurationdetail = 36 Then
@@ -387,8 +378,7 @@ Partial Public Class Form1
                             intMins = Convert.ToInt32(Mid(lineData, 4, 2))
                             intSecs = Convert.ToInt32(Mid(lineData, 7, 2))
                             ' "01:23:45" gives 5025000 ms.
-                            tsDuration = New TimeSpan(intHours, intMins, intSecs)
-                            GetDuration = Convert.ToInt64(tsDuration.TotalMilliseconds)
+                            GetDuration = Convert.ToInt64(New TimeSpan(intHours, intMins, intSecs).TotalMilliseconds)
                             Exit Function
                         Catch ex As Exception
                             ' A parse failure is reported and the loop continues, so the result is
@@ -480,7 +470,7 @@ Partial Public Class Form1
         Dim intLine As Integer
         Dim srtList As ArrayList
         Dim strSRTString As String
-        Dim strSRTpath As Object
+        Dim strSRTpath As String
 
         Try
             If isAdd = True Then

@@ -170,7 +170,6 @@ Partial Public Class Form1
     ''' aligned. An intLine past the end appends.
     ''' </summary>
     Private Sub AddScene(ByVal Values() As Long, ByVal intLine As Integer)
-        Dim strtext As String
         Dim intVal As Integer
         Dim blValcheck As Boolean = False
         Dim blSwitched As Boolean = False
@@ -182,7 +181,7 @@ Partial Public Class Form1
             intSlowY.Insert(intLine, Values(3))
             intSlowspeed.Insert(intLine, Values(4))
             ' A speed of 100 means no slow motion. Any other value marks the scene as slow.
-            blSlow.Insert(intLine, CBool(Values(4) <> 100.0))
+            blSlow.Insert(intLine, Values(4) <> 100.0)
             If intLine > 0 Then
                 ' Only the later of two neighbouring scenes keeps this flag, so it moves from the
                 ' previous scene to the new one.
@@ -194,9 +193,8 @@ Partial Public Class Form1
                 End If
                 ' The new scene takes its caption and playlist item from the scene before it. The
                 ' duration checks below use that item.
-                strtext = strCaption(intLine - 1)
-                strCaption.Insert(intLine, strtext)
-                intVal = (intPlitem(intLine - 1))
+                strCaption.Insert(intLine, strCaption(intLine - 1))
+                intVal = intPlitem(intLine - 1)
                 intPlitem.Insert(intLine, intVal)
                 ' A start before the previous scene's end is moved past it. With a previous end of
                 ' 500, a start of 300 becomes 502.
@@ -226,8 +224,7 @@ Partial Public Class Form1
                 ' At index 0 there is no previous scene, so the new scene is compared with the one
                 ' it pushes to index 1. There must already be at least one scene.
                 blNextitem.Insert(0, False)
-                strtext = strCaption(0)
-                strCaption.Insert(0, strtext)
+                strCaption.Insert(0, strCaption(0))
                 ' The first position always gets playlist item 0, and its checks below use 0 as
                 ' well.
                 intPlitem.Insert(0, 0)
