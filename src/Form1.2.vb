@@ -1,5 +1,4 @@
 Imports System.IO
-Imports System.Data.OleDb
 
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form

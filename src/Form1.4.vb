@@ -1,4 +1,3 @@
-Imports System.IO
 Imports Vlc.DotNet.Forms
 Imports Vlc.DotNet.Core
 

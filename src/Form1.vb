@@ -1,7 +1,3 @@
-Imports System.IO
-Imports Vlc.DotNet.Core
-Imports System.Security.AccessControl
-
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
