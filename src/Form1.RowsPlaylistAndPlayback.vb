@@ -20,9 +20,9 @@ Partial Public Class Form1
 
         If blAdd Then
             Try
-                ' ReDim Preserve may only resize the last dimension, so the first stays at 3 + 2
+                ' ReDim Preserve may only resize the last dimension, so the first stays at 5
                 ' (six rows, boxes A to F) and only the file count grows.
-                ReDim Preserve TxtPoints(3 + 2, intExistboxes + intNumber)
+                ReDim Preserve TxtPoints(5, intExistboxes + intNumber)
                 For i = 0 To intNumber - 1
                     BoxA = New TextBox
                     BoxB = New TextBox
@@ -111,7 +111,7 @@ Partial Public Class Form1
                 ' Columns are dropped from the top end and the loop removes controls from the
                 ' highest number down; e.g. 5 existing and 2 removed keep columns up to 3 and
                 ' remove rows 5 and 4.
-                ReDim Preserve TxtPoints(3 + 2, intExistboxes - intNumber)
+                ReDim Preserve TxtPoints(5, intExistboxes - intNumber)
 
                 For i = 0 To intNumber - 1
                     TabPage9.Controls.RemoveByKey("txtBox" & intExistboxes - i & "A")
